@@ -180,14 +180,17 @@ static void make_reply(void)
     reply[64] = reference & 0xFF;
     reply_pending = 1;
 
-    char path[4200];
+    /* Written aside and renamed, so that a reader never sees half of it. */
+    char path[4200], written[4200];
     snprintf(path, sizeof path, "%s.state", board_path);
-    FILE *f = fopen(path, "w");
+    snprintf(written, sizeof written, "%s.state.new", board_path);
+    FILE *f = fopen(written, "w");
     if (f == NULL)
         return;
     for (int r = 0; r < REGISTERS; r++)
         fprintf(f, "%s=%d\n", register_names[r], reply[r == ANALOG ? 45 : r + 3]);
     fclose(f);
+    rename(written, path);
 }
 
 /* One output report from the host. */
@@ -435,35 +438,46 @@ BOOL SetupDiDestroyDeviceInfoList(HANDLE set)
 
 static struct { int32_t size, devicetype, reserved; GUID classguid; char name[sizeof device_path]; } broadcast;
 static intptr_t registered_window;
+static MonoDomain *registered_domain;   /* the window's application domain */
 static intptr_t registration;
 static MonoMethod *post_message;
 
-/* The watcher is GC safe but while it posts, so that the collector never waits for it. */
-static void post(MonoDomain *domain, int event)
+/* Each notice is posted from a thread of its own that joins Mono and ends, so that neither the
+   collector nor the end of the program ever waits for the watcher. */
+static void *post(void *event)
 {
-    intptr_t window = registered_window, wparam = event, lparam = (intptr_t)&broadcast;
+    intptr_t window = registered_window, wparam = (intptr_t)event, lparam = (intptr_t)&broadcast;
     int message = WM_DEVICECHANGE;
     void *values[4] = {&window, &message, &wparam, &lparam};
     MonoObject *exception = NULL;
     if (window == 0)
-        return;
-    void *dummy, *cookie = mono_threads_attach_coop(domain, &dummy);
+        return NULL;
+    MonoThread *thread = mono_thread_attach(registered_domain);
     mono_runtime_invoke(post_message, NULL, values, &exception);
-    mono_threads_detach_coop(cookie, &dummy);
+    mono_thread_detach(thread);
+    return NULL;
 }
 
-static void *watch(void *domain)
+static void *watch(void *unused)
 {
+    char seen[sizeof board_path];
     pthread_mutex_lock(&board_lock);
     int was_present = board_present();
+    strcpy(seen, board_path);
     pthread_mutex_unlock(&board_lock);
     for (;;) {
         usleep(250000);
         pthread_mutex_lock(&board_lock);
         int present = board_present();
+        /* A new $BOARD names another board, which arrives even if the last one was there too. */
+        int other = strcmp(seen, board_path) != 0;
+        strcpy(seen, board_path);
         pthread_mutex_unlock(&board_lock);
-        if (present != was_present)
-            post(domain, present ? DBT_DEVICEARRIVAL : DBT_DEVICEREMOVECOMPLETE);
+        if (present != was_present || (present && other)) {
+            pthread_t poster;
+            pthread_create(&poster, NULL, post, (void *)(intptr_t)(present ? DBT_DEVICEARRIVAL : DBT_DEVICEREMOVECOMPLETE));
+            pthread_join(poster, NULL);
+        }
         was_present = present;
     }
     return NULL;
@@ -471,6 +485,8 @@ static void *watch(void *domain)
 
 HANDLE RegisterDeviceNotification(HANDLE window, void *filter, uint32_t flags)
 {
+    registered_window = (intptr_t)window;
+    registered_domain = mono_domain_get();
     if (post_message == NULL) {
         void *dummy, *cookie = mono_threads_attach_coop(mono_domain_get(), &dummy);
         MonoAssembly *forms = mono_assembly_loaded(mono_assembly_name_new("System.Windows.Forms"));
@@ -482,9 +498,8 @@ HANDLE RegisterDeviceNotification(HANDLE window, void *filter, uint32_t flags)
         broadcast.classguid = hid_guid;
         strcpy(broadcast.name, device_path);
         pthread_t watcher;
-        pthread_create(&watcher, NULL, watch, mono_get_root_domain());
+        pthread_create(&watcher, NULL, watch, NULL);
     }
-    registered_window = (intptr_t)window;
     return (HANDLE)++registration;
 }
 
