@@ -598,11 +598,11 @@ Partial Public Class Project
         End If
 
 
-        ' Cleared only after the ADC settings and Vdd are decoded, so FormOutputUpdate sees the
-        ' new values.
+        ' Cleared only after the ADC settings and Vdd are decoded and shown, so FormOutputUpdate
+        ' sees the new values and the form timer reads no control before they are on it.
         If FirstCommunication = True Then
-            FirstCommunication = False
             FormOutputUpdate()
+            FirstCommunication = False
         End If
 
         'ADC Update
