@@ -251,8 +251,9 @@ Partial Public Class Project
                     TRIState(5) = &H0
                     DigitalState(4) = &H0
                     DigitalState(5) = &H0
-                ElseIf FullBridgeForward.Checked = True Then
-                    PWMOptions = PWMOptions + &H40
+                ElseIf FullBridgeForward.Checked = True Or FullBridgeReverse.Checked = True Then
+                    ' Both full-bridge directions drive all four outputs.
+                    PWMOptions = PWMOptions + If(FullBridgeForward.Checked, &H40, &HC0)
                     PWMSteer = &H1F
                     TRIState(2) = &H0
                     TRIState(3) = &H0
@@ -262,9 +263,6 @@ Partial Public Class Project
                     DigitalState(3) = &H0
                     DigitalState(4) = &H0
                     DigitalState(5) = &H0
-                ElseIf FullBridgeReverse.Checked = True Then
-                    PWMOptions = PWMOptions + &HC0
-                    PWMSteer = &H1F
                 End If
             End If
             ' These are the upper eight bits of the 10-bit duty value.
