@@ -232,7 +232,8 @@ Public Class JobTests
             Assert.True(BoardHandles() > Before)
             Bench.Click("USBCommunicationDisableButton")
             Bench.Window.Close()
-            Assert.Equal(Before, BoardHandles())
+            ' An exchange still in flight holds the handle until it ends.
+            Bench.WaitFor(Function() BoardHandles() = Before, "the board handles closed")
         End Using
     End Sub
 
