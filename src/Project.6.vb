@@ -297,10 +297,11 @@ Partial Public Class Project
 #End Region
     ''' <summary>
     ''' One handler serves every PWM control. CheckedChanged fires on both the control losing a
-    ''' check and the one gaining it, so one switch between radio buttons runs this twice.
+    ''' check and the one gaining it, so one switch between radio buttons runs this twice. A change
+    ''' that FormOutputUpdate makes while it fills the form from the board is not read back.
     ''' </summary>
     Private Sub PWMSingleEnable_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PWMDisabled.CheckedChanged, HalfBridge.CheckedChanged, FullBridgeReverse.CheckedChanged, P1D.CheckedChanged, FullBridgeForward.CheckedChanged, P1C.CheckedChanged, PWMSingleEnable.CheckedChanged, P1B.CheckedChanged, P1A.CheckedChanged, P1BP1DActiveLow.CheckedChanged, P1AP1CActiveLow.CheckedChanged
-        If USBManualCommunicationButton.Checked = True Then
+        If USBManualCommunicationButton.Checked = True And FormOutRunning = False Then
             FormInputUpdate()
             EnableUSBWrite = True
         End If
