@@ -8,10 +8,10 @@ Public Class AboutBox
     Friend WithEvents LabelVersion As New Label With {.AutoSize = True, .Location = New Point(12, 36)}
     Friend WithEvents LabelCopyright As New Label With {.AutoSize = True, .Location = New Point(12, 60)}
     Friend WithEvents LabelDescription As New Label With {.AutoSize = True, .Location = New Point(12, 84)}
-    Friend WithEvents OKButton As New Button With {.Text = "OK", .Location = New Point(217, 116)}
+    Friend WithEvents OKButton As New Button With {.Text = "OK", .Location = New Point(297, 116)}
 
     Public Sub New()
-        ClientSize = New Size(304, 151)
+        ClientSize = New Size(384, 151)
         FormBorderStyle = FormBorderStyle.FixedDialog
         MaximizeBox = False
         MinimizeBox = False

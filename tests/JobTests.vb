@@ -219,6 +219,7 @@ Public Class JobTests
             Dim Labels As String() = About.Controls.OfType(Of Label)().Select(Function(Shown) Shown.Text).ToArray()
             Assert.Contains("USB Logic Tool", Labels)
             Assert.Contains("Version " & GetType(Project).Assembly.GetName().Version.ToString(), Labels)
+            Assert.All(About.Controls.OfType(Of Label)(), Sub(Shown) Assert.InRange(Shown.Right, 0, About.ClientSize.Width))
             About.Controls.OfType(Of Button)().Single().PerformClick()
             Assert.True(About.IsDisposed)
         End Using
