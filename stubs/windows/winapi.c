@@ -9,7 +9,8 @@
  *
  * The board is plugged in while the file named by $BOARD exists. Its lines are NAME=VALUE:
  * Vdd in mV (3300 when absent) and, for a pin RB4..RB7 or RC0..RC7, the voltage in mV applied
- * to it. Mono's FileStream takes only descriptors that Mono opened, so CreateFile opens
+ * to it; Held=1 says that another program holds the board, so that opening it for reading and
+ * writing fails. $OTHER_HIDS other HID devices, which cannot be opened, are listed before it. Mono's FileStream takes only descriptors that Mono opened, so CreateFile opens
  * /dev/null through Mono, and read, write and close are interposed for that descriptor: a
  * write hands the 65-byte output report to the board, the next read returns its input report.
  * After each report the board writes $BOARD.state (one NAME=VALUE line a register); its
@@ -109,12 +110,13 @@ static int is_board_handle(HANDLE h)
     return is_board_fd((int)(intptr_t)h);
 }
 
-/* Vdd and the pins' voltages from $BOARD; -1 for a pin with no line. */
-static void read_voltages(int *vdd, int mv[12])
+/* Vdd, the pins' voltages (-1 for a pin with no line) and Held from $BOARD. */
+static void read_voltages(int *vdd, int mv[12], int *held)
 {
     char line[256], name[64];
     int value;
     *vdd = 3300;
+    *held = 0;
     for (int i = 0; i < 12; i++)
         mv[i] = -1;
     FILE *f = fopen(board_path, "r");
@@ -124,6 +126,8 @@ static void read_voltages(int *vdd, int mv[12])
         if (sscanf(line, " %63[^= ] = %d", name, &value) == 2) {
             if (strcasecmp(name, "Vdd") == 0 && value > 0)
                 *vdd = value;
+            if (strcasecmp(name, "Held") == 0)
+                *held = value;
             for (int i = 0; i < 12; i++)
                 if (strcasecmp(name, pin_names[i]) == 0)
                     mv[i] = value;
@@ -149,8 +153,8 @@ static void eeprom(int store)
 /* The input report for the board's present state, then $BOARD.state from it. */
 static void make_reply(void)
 {
-    int vdd, mv[12];
-    read_voltages(&vdd, mv);
+    int vdd, mv[12], held;
+    read_voltages(&vdd, mv, &held);
     memset(reply, 0, REPORT);
     reply[1] = 0x47;
     reply[2] = 0x61;
@@ -281,9 +285,12 @@ HANDLE CreateFile(const char *name, uint32_t access, uint32_t share, void *secur
 {
     pthread_mutex_lock(&board_lock);
     int present = board_present();
+    int vdd, mv[12], held = 0;
+    if (present && access != 0)
+        read_voltages(&vdd, mv, &held);
     pthread_mutex_unlock(&board_lock);
-    if (name == NULL || strcasecmp(name, device_path) != 0 || !present) {
-        errno = ENOENT;
+    if (name == NULL || strcasecmp(name, device_path) != 0 || !present || held) {
+        errno = held ? EBUSY : ENOENT;
         return INVALID_HANDLE_VALUE;
     }
     /* System.IO.File.Open("/dev/null", FileMode.Open, FileAccess.ReadWrite) */
@@ -392,39 +399,49 @@ BOOLEAN HidD_FlushQueue(HANDLE device)
     return 1;
 }
 
-/* setupapi.dll: a device information set is whether the board was there when it was made. */
+/* setupapi.dll: a device information set is the number of other HID devices, then whether the
+   board was there when it was made. An interface's Reserved is its index. */
 
 HANDLE SetupDiGetClassDevs(const GUID *guid, const char *enumerator, HANDLE parent, uint32_t flags)
 {
-    int *set = malloc(sizeof *set);
+    int *set = malloc(2 * sizeof *set);
+    int hid = memcmp(guid, &hid_guid, sizeof hid_guid) == 0;
+    set[0] = hid && getenv("OTHER_HIDS") != NULL ? atoi(getenv("OTHER_HIDS")) : 0;
     pthread_mutex_lock(&board_lock);
-    *set = memcmp(guid, &hid_guid, sizeof hid_guid) == 0 && board_present();
+    set[1] = hid && board_present();
     pthread_mutex_unlock(&board_lock);
     return set;
 }
 
 BOOL SetupDiEnumDeviceInterfaces(HANDLE set, void *device_info, const GUID *guid, uint32_t index, SP_DEVICE_INTERFACE_DATA *data)
 {
-    if (index != 0 || !*(int *)set) {
+    int *members = set;
+    if (index > (uint32_t)members[0] || (index == (uint32_t)members[0] && !members[1])) {
         errno = 259; /* ERROR_NO_MORE_ITEMS */
         return 0;
     }
     data->InterfaceClassGuid = hid_guid;
     data->Flags = 1;
+    data->Reserved = index;
     return 1;
 }
 
 /* SP_DEVICE_INTERFACE_DETAIL_DATA: a DWORD cbSize, then the path. */
 BOOL SetupDiGetDeviceInterfaceDetail(HANDLE set, SP_DEVICE_INTERFACE_DATA *data, char *detail, uint32_t size, uint32_t *required, void *device_info)
 {
-    uint32_t needed = 4 + sizeof device_path;
+    char path[sizeof device_path];
+    if (data->Reserved < (uintptr_t)((int *)set)[0])
+        snprintf(path, sizeof path, "\\\\?\\hid#vid_0000&pid_%04x#other#{4d1e55b2-f16f-11cf-88cb-001111000030}", (unsigned)data->Reserved);
+    else
+        strcpy(path, device_path);
+    uint32_t needed = 4 + strlen(path) + 1;
     if (required != NULL)
         *required = needed;
     if (detail == NULL || size < needed) {
         errno = 122; /* ERROR_INSUFFICIENT_BUFFER */
         return 0;
     }
-    memcpy(detail + 4, device_path, sizeof device_path);
+    memcpy(detail + 4, path, needed - 4);
     return 1;
 }
 
