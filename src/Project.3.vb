@@ -169,6 +169,7 @@ Partial Public Class Project
                                 If Hid.HidD_GetManufacturerString(HIDHandle, StringBuffer, 126) = True Then ManufacturerString = Marshal.PtrToStringAuto(StringBuffer)
                                 If Hid.HidD_GetProductString(HIDHandle, StringBuffer, 126) = True Then ProductString = Marshal.PtrToStringAuto(StringBuffer)
                                 If Hid.HidD_GetSerialNumberString(HIDHandle, StringBuffer, 126) = True Then SerialString = Marshal.PtrToStringAuto(StringBuffer)
+                                Marshal.FreeHGlobal(StringBuffer)
 
                                 'Missing info is set to N/A
                                 If ManufacturerString = Nothing Then ManufacturerString = "N/A"
@@ -197,7 +198,7 @@ Partial Public Class Project
                     'Keep looking until we find the device or there are no more left to examine.
                     MemberIndex = MemberIndex + 1
 
-                Loop Until ((DevicePathNameString(MemberIndex) = vbNullString) Or (MemberIndex = DevicePathNameString.Length) Or (DeviceDetected = True))
+                Loop Until ((MemberIndex = DevicePathNameString.Length) OrElse (DevicePathNameString(MemberIndex) = vbNullString) Or (DeviceDetected = True))
 
             End If
 
@@ -220,6 +221,7 @@ Partial Public Class Project
                 If (HIDHandle.IsInvalid = True) Then 'Can't open the handle. May be open in another app.
 
                     ExclusiveAccess = True
+                    DeviceDetected = False
 
                 Else
 

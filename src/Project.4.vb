@@ -146,7 +146,7 @@ Partial Public Class Project
                 Dim PWMFrequencyValue As UInt64
                 Dim MaxPWMFrequency As UInt64
                 Dim FrequencyRequired As UInt64
-                Dim MaxPWMDuty As UInt16
+                Dim MaxPWMDuty As UInt16 = 1024 'Stays out of range when no prescaler fits
                 Dim MaxPWMPR As Byte
                 Dim MaxPreScaler As Byte
 

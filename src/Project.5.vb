@@ -27,10 +27,6 @@ Partial Public Class Project
                 MicrocontrollerRevision.Text = "Microcontroller Revision: " & Revision.ToString
                 VddLabel.Text = "Vdd: " & Vdd.ToString & " mV"
                 ADCResolution.Text = "ADC Resoultion: " & Resolution.ToString & " bits"
-                ' DACResolutionVoltage and DACVoltageValue are recomputed further down, so these
-                ' two labels show the values from the previous pass.
-                DACResolution.Text = "Resolution: 5 bits; " & DACResolutionVoltage.ToString & " mV"
-                DACVoltage.Text = "Voltage: " & DACVoltageValue.ToString & " mV"
 
                 '-----Update RB DIsplay on Manual Settings-----
                 If TRIState(8) = 0 Then
@@ -455,10 +451,12 @@ Partial Public Class Project
 
                 'UPDATE DAC SETTINGS
                 DACResolutionVoltage = CUShort(Vdd / 32)
-                ' DACOutput is a 5-bit code (0 to &H1F) scaled to Vdd; the 1.0 forces floating
+                ' DACOutput is a 5-bit code (0 to &H1F) in steps of Vdd / 32; the 1.0 forces floating
                 ' division before CUShort rounds. Example: Vdd 3300, DACOutput 16 gives 16 * 3300
-                ' / 31 = 1703.2, shown as 1703 mV, and code 31 gives the full 3300.
-                DACVoltageValue = CUShort(1.0 * DACOutput * Vdd / &H1F)
+                ' / 32 = 1650 mV, and code 31 gives 3197 mV.
+                DACVoltageValue = CUShort(1.0 * DACOutput * Vdd / 32)
+                DACResolution.Text = "Resolution: 5 bits; " & DACResolutionVoltage.ToString & " mV"
+                DACVoltage.Text = "Voltage: " & DACVoltageValue.ToString & " mV"
                 ' An out-of-range DACOutput shows 0 instead of throwing from DACSet.Value.
                 If DACOutput >= DACSet.Minimum And DACOutput <= DACSet.Maximum Then
                     DACSet.Value = DACOutput

@@ -9,6 +9,24 @@ Public Class JobTests
             Bench.Open()
             Assert.Equal("Status: Connected", Bench.Label("LabelStatus"))
         End Using
+        ' A board that another program holds open for reading and writing is not connected.
+        Using Bench As New Harness()
+            Bench.Plug("Vdd=3300", "Held=1")
+            Bench.Window = New Project()
+            Bench.Window.Show()
+            Assert.Equal("Status: Disconnected", Bench.Label("LabelStatus"))
+        End Using
+        ' Nor is a board behind 128 other HID devices, which fill the list of paths; the window opens.
+        Environment.SetEnvironmentVariable("OTHER_HIDS", "128")
+        Try
+            Using Bench As New Harness("Vdd=3300")
+                Bench.Window = New Project()
+                Bench.Window.Show()
+                Assert.Equal("Status: Disconnected", Bench.Label("LabelStatus"))
+            End Using
+        Finally
+            Environment.SetEnvironmentVariable("OTHER_HIDS", Nothing)
+        End Try
     End Sub
 
     <Fact>
@@ -137,8 +155,8 @@ Public Class JobTests
             Bench.Click("DACEnabled")
             Bench.Find(Of TrackBar)("DACSet").Value = 16
             Bench.WaitFor(Function() Bench.State("REFCON1") = &HA0 AndAlso Bench.State("REFCON2") = 16, "the DAC settings")
-            ' 16 of 31 steps of 3305 mV.
-            Bench.WaitFor(Function() Bench.Label("DACVoltage") = "Voltage: 1706 mV", "the DAC voltage")
+            ' 16 steps of 3305 / 32 mV.
+            Bench.WaitFor(Function() Bench.Label("DACVoltage") = "Voltage: 1652 mV", "the DAC voltage")
             Assert.Equal("Resolution: 5 bits; 103 mV", Bench.Label("DACResolution"))
         End Using
     End Sub
