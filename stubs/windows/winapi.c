@@ -10,8 +10,9 @@
  * The board is plugged in while the file named by $BOARD exists. Its lines are NAME=VALUE:
  * Vdd in mV (3300 when absent) and, for a pin RB4..RB7 or RC0..RC7, the voltage in mV applied
  * to it; Held=1 says that another program holds the board, so that opening it for reading and
- * writing fails. $OTHER_HIDS other HID devices, which cannot be opened, are listed before it. Mono's FileStream takes only descriptors that Mono opened, so CreateFile opens
- * /dev/null through Mono, and read, write and close are interposed for that descriptor: a
+ * writing fails. $OTHER_HIDS other HID devices, which cannot be opened, are listed before it.
+ * Mono's FileStream takes only descriptors that Mono opened, so CreateFile opens /dev/null
+ * through Mono, and read, write and close are interposed for that descriptor: a
  * write hands the 65-byte output report to the board, the next read returns its input report.
  * After each report the board writes $BOARD.state (one NAME=VALUE line a register); its
  * EEPROM is $BOARD.eeprom. A thread posts WM_DEVICECHANGE to the window registered through
