@@ -307,7 +307,7 @@ Partial Public Class Project
         End If
     End Sub
 
-    Private Sub RichTextBox1_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles WebLink.MouseClick
+    Private Sub WebLink_MouseClick(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles WebLink.MouseClick
         ' The address opens with the system's default handler. The colour change then marks the
         ' link as visited.
         System.Diagnostics.Process.Start("http://project-site.example/")
@@ -315,9 +315,9 @@ Partial Public Class Project
         WebLink.ForeColor = Color.Purple
     End Sub
 
-    Private Sub RichTextBox1_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WebLink.TextChanged
+    Private Sub WebLink_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles WebLink.TextChanged
 
     End Sub
-    Public Delegate Sub UF()
+    Public Delegate Sub FormOutputUpdateDelegate()
 
 End Class

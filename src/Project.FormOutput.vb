@@ -6,7 +6,7 @@ Partial Public Class Project
         ' Controls may only be touched on the UI thread, so a call from another thread is
         ' marshalled there and blocks until the redraw ends.
         If InvokeRequired Then
-            Invoke(New UF(AddressOf FormOutputUpdate))
+            Invoke(New FormOutputUpdateDelegate(AddressOf FormOutputUpdate))
         Else
             ' The flag skips a second redraw that starts while one is still filling the controls.
             If FormOutRunning = False Then
@@ -654,7 +654,7 @@ Partial Public Class Project
     ''' CheckedChanged fires both for the button turned off and for the one turned on, so switching
     ''' modes runs the update twice.
     ''' </summary>
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles USBContinousCommunicationButton.CheckedChanged, USBCommunicationDisableButton.CheckedChanged, USBManualCommunicationButton.CheckedChanged, USBTimedCommunicationButton.CheckedChanged
+    Private Sub USBCommunicationButton_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles USBContinousCommunicationButton.CheckedChanged, USBCommunicationDisableButton.CheckedChanged, USBManualCommunicationButton.CheckedChanged, USBTimedCommunicationButton.CheckedChanged
         USBWriteModeSelectionUpdate()
     End Sub
     Private Sub DataUpdateButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles DataUpdateButton.Click
