@@ -34,10 +34,10 @@ Partial Public Class Project
 
         'Set the DEV_BROADCAST_DEVICEINTERFACE dbcc_classguid parameter
         'to the DeviceClassGUID of the device to be monitored.
-        DevBroadcastDeviceInterface.dbcc_devicetype = CInt(DeviceManagement.DBT_DEVTYP_DEVICEINTERFACE)
+        DevBroadcastDeviceInterface.dbcc_devicetype = DeviceManagement.DBT_DEVTYP_DEVICEINTERFACE
         ' The size must be the marshalled size, since the structure is copied to unmanaged memory
         ' before the call.
-        DevBroadcastDeviceInterface.dbcc_size = CInt(Marshal.SizeOf(DevBroadcastDeviceInterface))
+        DevBroadcastDeviceInterface.dbcc_size = Marshal.SizeOf(DevBroadcastDeviceInterface)
         DevBroadcastDeviceInterface.dbcc_reserved = 0
         DevBroadcastDeviceInterface.dbcc_classguid = HIDGuid
 
@@ -69,7 +69,7 @@ Partial Public Class Project
                     End If
                 Else
                     ' Any HID arrival triggers a full rescan while nothing is connected.
-                    ' FindTheHid itself filters on VendorID and product ID 2.
+                    ' FindTheHid itself filters on VendorID and ProductID.
                     If Not (DeviceDetected) Then 'If the device was abruptly removed before we could detach it, just redetect to change the connect state
                         FindTheHid()
                     End If
@@ -154,7 +154,7 @@ Partial Public Class Project
                         If Hid.HidD_GetAttributes(HIDHandle, MyHid.DeviceAttributes) Then
 
                             'Find out if the device matches the one we're looking for.
-                            If (MyHid.DeviceAttributes.VendorID = VendorID) And (MyHid.DeviceAttributes.ProductID = 2) Then
+                            If (MyHid.DeviceAttributes.VendorID = VendorID) And (MyHid.DeviceAttributes.ProductID = ProductID) Then
 
                                 'Found the device.
                                 DeviceDetected = True
@@ -490,7 +490,7 @@ Partial Public Class Project
 
     Private Sub DeviceReadUpdate(ByVal USBInData() As Byte)
 
-        Dim IndexA, IndexB, IndexC, IndexD, IndexM, Index, IndexADC As Byte
+        Dim IndexA, IndexB, IndexC, IndexD, IndexM, IndexADC As Byte
 
         If FirstCommunication = True Then
             'Update form

@@ -21,7 +21,6 @@ Module Startup
     Sub ConsoleMain(ByVal Arguments() As String)
         Dim bPause As Boolean = False
 
-        Dim Result As String
         Dim ArgumentSub() As String
         For ArgumentLoop As Integer = 1 To Arguments.Length - 1
             ArgumentSub = Arguments(ArgumentLoop).Split("="c)
@@ -37,7 +36,7 @@ Module Startup
         If bPause = True Then
             Console.WriteLine()
             Console.Write("Press ENTER to continue")
-            Result = Console.ReadLine
+            Console.ReadLine()
         End If
 
     End Sub
