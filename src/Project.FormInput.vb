@@ -1,16 +1,6 @@
 Partial Public Class Project
     Inherits System.Windows.Forms.Form
 
-#Region "Variables"
-    'PWM
-    'DAC
-    'PORTS
-
-#End Region
-
-#Region "Controls"
-#End Region
-
 #Region "Form Input Update"
     Sub FormInputUpdate()
         ' A call made while the flag is set skips the whole update.
